@@ -79,7 +79,7 @@ Public Class Form_Main
         If Admin_Rights_Check() = False Then
             Application.Exit()
         Else
-            PATH_Screenshot = DAT_Path & "Screenshots\"
+            PATH_Screenshot = DAT_Path & "Screenshots" & Path.DirectorySeparatorChar
             If Directory.Exists(PATH_Screenshot) = False Then
                 Directory.CreateDirectory(PATH_Screenshot)
             End If
@@ -219,7 +219,15 @@ Public Class Form_Main
         End If
     End Sub
 
+    ''' <summary>
+    ''' The menu item tells whether this copy is registered.
+    ''' </summary>
     Sub Donate_Set()
+        If PRG_Donate = True Then
+            TSM_Donate.Text = "Registered copy: thank you for your donation!"
+        Else
+            TSM_Donate.Text = "Donate and register (this copy is not registered)"
+        End If
     End Sub
 
 #Region "CheckUpdate"
@@ -517,6 +525,8 @@ Public Class Form_Main
     Private Sub TSM_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Exit.Click
         ' If the app is still running 10 seconds after Close, Timer_Close forces Application.Exit.
         Timer_Close.Enabled = True
+        ' Hidden first: under Mono a tray icon that showed a balloon hangs the exit while still visible.
+        NotifyIcon_MSC.Visible = False
         Me.Close()
     End Sub
     Private Sub TSM_CkUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_CkUpdate.Click
