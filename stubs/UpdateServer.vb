@@ -19,6 +19,7 @@ Public Module UpdateServer
             BitConverter.ToString(Security.Cryptography.MD5.Create.ComputeHash(IO.File.ReadAllBytes(ExePath))).Replace("-", "")
         Dim Listener As New Net.HttpListener
         Listener.Prefixes.Add("http://localhost:" & Port & "/")
+        Listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
         Listener.Start()
         Threading.Tasks.Task.Run(
             Sub()

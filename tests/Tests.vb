@@ -223,6 +223,17 @@ Public Class Jobs
     End Sub
 
     <Fact>
+    Sub UniqueFilename_NeverGivesAnExistingName()
+        Start()
+        Dim Names As New List(Of String)
+        For I As Integer = 1 To 3
+            Names.Add(Get_Unique_Filename(PATH_Screenshot & "Capture_", "png"))
+            IO.File.WriteAllText(Names.Last, "")
+        Next
+        Assert.Equal(3, Names.Distinct.Count)
+    End Sub
+
+    <Fact>
     Sub MenuSettings_SavedAndReadBackAtTheNextStart_OneOutputStaysOn()
         Start()
         For Each Item As ToolStripMenuItem In {Main.TSM_KeyGrab, Main.TSM_SaveToClipboard, Main.TSM_FormatJPG, Main.TSM_JPGQ_99, Main.TSM_MinimizeToSystray, Main.TSM_Remember_Size}
