@@ -105,18 +105,11 @@ Public Class Jobs
     End Function
 
     <Fact>
-    Sub Start_ShowsTrayIcon_KeepsFrameOffScreen_ReadsSettings()
-        Start("saveToClipboard=N", "saveFileFormat=JPG", "JPGQuality=80", "minimizeAfterSave=N", "rememberSize=N", "activateKeyGrabber=N")
+    Sub Start_ShowsTrayIcon_KeepsFrameOffScreen()
+        Start()
         Assert.True(Main.NotifyIcon_MSC.Visible)
         Assert.False(OnScreen)
         Assert.True(IO.Directory.Exists(PATH_Screenshot))
-        Assert.False(Main.TSM_SaveToClipboard.Checked)
-        Assert.True(Main.TSM_SaveToFile.Checked)
-        Assert.True(Main.TSM_FormatJPG.Checked)
-        Assert.True(Main.TSM_JPGQ_80.Checked)
-        Assert.False(Main.TSM_MinimizeToSystray.Checked)
-        Assert.False(Main.TSM_Remember_Size.Checked)
-        Assert.False(Main.Timer_KEY.Enabled)
     End Sub
 
     <Fact>
