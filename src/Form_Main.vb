@@ -171,7 +171,7 @@ Public Class Form_Main
 
                         ' A saved size is applied only if it respects the minimum size and fits
                         ' the primary screen.
-                        If W >= Me.MinimumSize.Width And H > Me.MinimumSize.Height Then
+                        If W >= Me.MinimumSize.Width And H >= Me.MinimumSize.Height Then
                             If W <= Screen.PrimaryScreen.Bounds.Width And H <= Screen.PrimaryScreen.Bounds.Height Then
                                 Me.Width = W
                                 Me.Height = H
@@ -370,6 +370,9 @@ Public Class Form_Main
                 ErrGrab = True
             End Try
         End If
+        MyG.Dispose()
+        ' The clipboard keeps the image it was given; an image given only to a file is freed here.
+        If DAT_SaveToClipboard = False Then MyImage.Dispose()
 
         If ErrGrab = False Then
             ' Zero-padded time, e.g. 9:05:07 gives "[09:05:07]". Shown only when no output failed.

@@ -124,7 +124,7 @@ Public Class Jobs
     <Theory>
     <InlineData("300", "200", True)>
     <InlineData("9000", "200", False)>
-    <InlineData("300", "40", False)>
+    <InlineData("300", "39", False)>
     <InlineData("3OO", "200", False)>
     Sub Start_AppliesSavedSize_OnlyWhenItFits(ByVal W As String, ByVal H As String, ByVal Applied As Boolean)
         Start("lastSizeW=" & W, "lastSizeH=" & H)
