@@ -15,7 +15,7 @@ Public Class Form_Main
     ''' Runs on KeyDown, so a held key repeats. Esc hides the frame and Enter grabs. Arrows move the
     ''' frame by 1 px, and Shift+arrows resize it by 1 px.
     ''' </summary>
-    Private Sub Form_Main_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form_Main_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             PB_Minimize_Click(Nothing, Nothing)
         ElseIf e.KeyCode = Keys.Enter Then
