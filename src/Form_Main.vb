@@ -355,14 +355,14 @@ Public Class Form_Main
                 If DAT_SaveFormat = "PNG" Then
                     MyImage.Save(MyFile, Drawing.Imaging.ImageFormat.Png)
                 Else
-                    Dim jgpEncoder As System.Drawing.Imaging.ImageCodecInfo = GetImageEncoder(Drawing.Imaging.ImageFormat.Jpeg)
+                    Dim jpgEncoder As System.Drawing.Imaging.ImageCodecInfo = GetImageEncoder(Drawing.Imaging.ImageFormat.Jpeg)
 
                     Dim myEncoderParameters As New System.Drawing.Imaging.EncoderParameters(1)
 
                     ' Quality comes from the menu, one of 70, 80, 90 or 99.
                     Dim myEncoderParameter As New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, DAT_JPG_Quality)
                     myEncoderParameters.Param(0) = myEncoderParameter
-                    MyImage.Save(MyFile, jgpEncoder, myEncoderParameters)
+                    MyImage.Save(MyFile, jpgEncoder, myEncoderParameters)
                 End If
             Catch ex As Exception
                 Update_LOG("ERROR [PB_Grab_Click.img.Save] [" & ex.Message & "]", True)
