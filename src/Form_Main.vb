@@ -264,8 +264,7 @@ Public Class Form_Main
                 ' Update phase: retry on each tick until a check succeeds or the shared counter
                 ' passes 10. Because the counter is not reset, the tracking phase then runs on its
                 ' next tick.
-                Dim RES_CheckUpdates_idle As Boolean = True
-                If WEB_CheckUpdate(RES_CheckUpdates_idle, Nothing) Then
+                If WEB_CheckUpdate(True, Nothing) Then
                     GLB_Timer_CK_onlyStats = True
                 Else
                     If GLB_Timer_CK_count > 10 Then
@@ -346,7 +345,6 @@ Public Class Form_Main
         If DAT_SaveToFile = True Then
 
             Dim MyFile As String = ""
-            Dim MyConvert As ImageConverter = New ImageConverter
 
             ' The extension is the format in lower case, e.g. "jpg".
             MyFile = Get_Unique_Filename(PATH_Screenshot & "Capture_", DAT_SaveFormat.ToLower)
