@@ -51,7 +51,7 @@ Public Class Form_Main
             End If
 
             If Mod_Shift = True Then
-                Me.Size = New Point(X, Y)
+                Me.Size = New Size(X, Y)
                 Me.Label_Size.Text = Me.Width & "x" & Me.Height
             Else
                 ' Clamped to the primary screen only with one monitor. With several monitors the
@@ -411,7 +411,7 @@ Public Class Form_Main
     Private Sub Timer_Resize_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Resize.Tick
         ' Size follows the cursor relative to the top-left corner every 25 ms. The form's
         ' MinimumSize of 50x40 caps shrinking.
-        Me.Size = New Point(Cursor.Position.X - Me.Location.X, Cursor.Position.Y - Me.Location.Y)
+        Me.Size = New Size(Cursor.Position.X - Me.Location.X, Cursor.Position.Y - Me.Location.Y)
         Me.Label_Size.Text = Me.Width & "x" & Me.Height
     End Sub
 #End Region
